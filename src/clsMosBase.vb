@@ -1,0 +1,2 @@
+Public Class clsMosBase
+End Class
