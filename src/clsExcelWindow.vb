@@ -48,7 +48,7 @@ Public Class clsExcelWindow
 
             ' Only the first matching window is kept. A second running Excel may be picked instead
             ' of this one.
-            If hwndList.Count > 0 Then _Hwnd = CType(hwndList(0), IntPtr)
+            If hwndList.Count > 0 Then _Hwnd = hwndList(0)
         Catch ex As Exception
             Return False
         End Try
@@ -100,7 +100,7 @@ Public Class clsExcelWindow
             ' The count is read once at loop start. Index 1 is always used because each Close
             ' shifts the remaining workbooks down.
             For i = 1 To _Excel.Workbooks.Count
-                workbook = CType(_Excel.Workbooks(1), Microsoft.Office.Interop.Excel.Workbook)
+                workbook = _Excel.Workbooks(1)
                 ' Set before each Close so the base class lets this programmatic close through.
                 _CanClose = True
                 workbook.Close(False)
